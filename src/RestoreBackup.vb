@@ -1,27 +1,23 @@
-''' <summary>
-''' Backs up the database named in a connection string to a file, and restores it from one,
-''' telling the user the outcome.
-''' </summary>
+' Backs up the database of a connection string to a file and restores it from one,
+' telling the user the outcome.
 Public Class RestoreBackup
 
     Public Shared Sub BackUp(ByVal path As String, ByVal connectionString As String)
-        Dim database As String = New SqlConnectionStringBuilder(connectionString).InitialCatalog
-        Execute("BACKUP DATABASE @db TO DISK = @path", database, path, connectionString, "Backup completed.")
+        Execute("BACKUP DATABASE @db TO DISK = @path", path, connectionString, "Backup completed.")
     End Sub
 
+    ' No session, not even a pooled one, may use the database while it is restored.
     Public Shared Sub Restore(ByVal path As String, ByVal connectionString As String)
-        ' No session may use the database while it is restored, not even a pooled one,
-        ' so the pooled connections go and this one goes through master.
         SqlConnection.ClearAllPools()
+        Execute("RESTORE DATABASE @db FROM DISK = @path WITH REPLACE", path, connectionString, "Restore completed.", "master")
+    End Sub
+
+    Private Shared Sub Execute(ByVal sql As String, ByVal path As String, ByVal connectionString As String, ByVal done As String, Optional ByVal catalog As String = Nothing)
         Dim builder As New SqlConnectionStringBuilder(connectionString)
         Dim database As String = builder.InitialCatalog
-        builder.InitialCatalog = "master"
-        Execute("RESTORE DATABASE @db FROM DISK = @path WITH REPLACE", database, path, builder.ConnectionString, "Restore completed.")
-    End Sub
-
-    Private Shared Sub Execute(ByVal sql As String, ByVal database As String, ByVal path As String, ByVal connectionString As String, ByVal done As String)
+        builder.InitialCatalog = If(catalog, database)
         Try
-            Using connection As New SqlConnection(connectionString)
+            Using connection As New SqlConnection(builder.ConnectionString)
                 Dim command As New SqlCommand(sql, connection)
                 command.Parameters.AddWithValue("@db", database)
                 command.Parameters.AddWithValue("@path", path)
