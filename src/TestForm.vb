@@ -13,9 +13,7 @@ Public Class TestForm
         ' Cancelling the dialog leaves the path box unchanged.
         If (sfdBackUp.ShowDialog(Me) = System.Windows.Forms.DialogResult.OK) Then
 
-            Dim file As String = sfdBackUp.FileName
-
-            txtPathBackUp.Text = file
+            txtPathBackUp.Text = sfdBackUp.FileName
         End If
 
 
@@ -28,8 +26,7 @@ Public Class TestForm
 
         If (ofdRestore.ShowDialog(Me) = System.Windows.Forms.DialogResult.OK) Then
 
-            Dim file As String = ofdRestore.FileName
-            txtPathRestore.Text = file
+            txtPathRestore.Text = ofdRestore.FileName
 
         End If
 
